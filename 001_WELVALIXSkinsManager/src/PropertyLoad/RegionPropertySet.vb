@@ -1,0 +1,6 @@
+Namespace PropertyLoad
+    Partial Public Class RegionPropertySet
+        Implements IPropertySet
+
+    End Class
+End Namespace
