@@ -19,7 +19,7 @@ Namespace PropertyLoad
             ' in multithreading, there's PropertyGrid and could be set some control's properties, so a lock is need here.
             SyncLock skinInfo.SkinImages
                 If Not skinInfo.SkinImages.ContainsKey(pictureNode.InnerText) Then
-                    Dim img As Image = Image.FromFile(skinInfo.Directory + "\" + pictureNode.InnerText)
+                    Dim img As Image = Image.FromFile(System.IO.Path.Combine(skinInfo.Directory, pictureNode.InnerText))
                     skinInfo.SkinImages.Add(pictureNode.InnerText, img)
                 End If
             End SyncLock
