@@ -30,7 +30,7 @@ Partial Public Class ClipProgressBar
 
         Dim p As Point = New System.Drawing.Point(0, 0)
         Dim bs As Size = New System.Drawing.Size(17, 17)
-        BtnRect = New Rectangle(Me.Location, bs)
+        BtnRect = New Rectangle(p, bs)
 
         ' Each bitmap property calls Invalidate, so the control repaints with these images.
         PlanBtnNol = My.Resources.pd1
@@ -128,6 +128,10 @@ Partial Public Class ClipProgressBar
             LeftButtomP_IB.Top = iTop
             ControlLocality(LeftButtomP_IB)
         End If
+    End Sub
+    Private Sub LeftButtom_IB_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        _IsMouseDown = True
+        _oPointClicked = e.Location
     End Sub
     Private Sub LeftButtom_IB_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LeftButtomP_IB.MouseUp
         _IsMouseDown = False
@@ -271,6 +275,20 @@ Partial Public Class ClipProgressBar
         Invalidate()
     End Sub
 
+    ''' <summary>
+    ''' A press on the thumb starts a drag from its place; a press elsewhere sets TemBtnLeft so that
+    ''' MouseUp puts the thumb's middle under the pointer.
+    ''' </summary>
+    Private Sub ProgressBar_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        DownPoint = e.Location
+        If BtnRect.Contains(e.X, e.Y) Then
+            MouDown = True
+            TemBtnLeft = BtnRect.Left
+        Else
+            TemBtnLeft = e.X - BtnRect.Width \ 2
+        End If
+    End Sub
+
     Private Sub ProgressBar_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         Dim p As Point
         Dim bs As Size
@@ -288,7 +306,7 @@ Partial Public Class ClipProgressBar
                 p.X = (Me.Width - BtnRect.Width)
             End If
             bs = New Size(BtnRect.Width, BtnRect.Height)
-            BtnRect = New Rectangle(Me.Location, bs)
+            BtnRect = New Rectangle(p, bs)
 
             BtnStrar = 2
         End If
@@ -307,7 +325,7 @@ Partial Public Class ClipProgressBar
                 p.X = (Me.Width - BtnRect.Width)
             End If
             Dim bs As New Size(BtnRect.Width, BtnRect.Height)
-            BtnRect = New Rectangle(Me.Location, bs)
+            BtnRect = New Rectangle(p, bs)
             Me.Invalidate()
         End If
 
@@ -391,6 +409,10 @@ Partial Public Class ClipProgressBar
             RightButtomP_IB.Top = iTop
             ControlLocality(RightButtomP_IB)
         End If
+    End Sub
+    Private Sub RightButtom_IB_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        _IsMouseDownRight = True
+        _oPointClickedRight = e.Location
     End Sub
     Private Sub RightButtom_IB_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RightButtomP_IB.MouseUp
         _IsMouseDownRight = False
