@@ -20,6 +20,7 @@ Imports WELVALIX.Controls
         AudioStreamBtn.Location = New Point(55, 30)
         AudioStreamBtn.ForeColor = Color.Black
         AddHandler AudioStreamBtn.Click, AddressOf AudioStreamBtn_Click
+        AddHandler AudioStreamBtn.MouseDown, AddressOf AudioStreamBtn_MouseDown
         Me.Controls.Add(AudioStreamBtn)
         cmsAudioStreamSelect = New ContextMenuStrip()
     End Sub
