@@ -99,7 +99,7 @@ Partial Public Class ButtonControl
         ' The picture is drawn into this off-screen bitmap first and then copied to the screen in
         ' one call. Its full source rectangle is stretched to Width x Height, whatever its own
         ' size.
-        Dim b As New Bitmap(ClientRectangle.Width, ClientRectangle.Height, Imaging.PixelFormat.Format64bppArgb)
+        Dim b As New Bitmap(ClientRectangle.Width, ClientRectangle.Height, Imaging.PixelFormat.Format32bppArgb)
         Dim bg As Graphics = Graphics.FromImage(b)
 
         g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
@@ -204,7 +204,7 @@ Partial Public Class ButtonControl
 
 
     Private Sub buttonText_Click(sender As Object, e As System.EventArgs) Handles buttonText.Click
-
+        Me.OnClick(e)
     End Sub
 #End Region
 
