@@ -181,6 +181,11 @@ Public Class CustomSideBarSubItem
         MyBase.OnMouseEnter(e)
         isMouseOn = True
         Me.Invalidate()
+        ' The group's hint preview shows this tile's picture enlarged beside it.
+        getPanRect()
+        CopyDestBack(SubItemImage)
+        SideBarItem.HintPan.Visible = True
+        SideBarItem.HintPan.BringToFront()
 
     End Sub
 
@@ -188,6 +193,7 @@ Public Class CustomSideBarSubItem
         MyBase.OnMouseLeave(e)
         isMouseOn = False
         Me.Invalidate()
+        SideBarItem.HintPan.Visible = False
     End Sub
 
     ''' <summary>
