@@ -302,7 +302,7 @@ Public Class SkinOption
             ' The icon is read once from the skins root folder given to LoadSkins and then
             ' cached. Setting a value replaces the cached icon.
             If SkinOption._icon Is Nothing AndAlso File.Exists(SkinOption._skinPath + "\icon.ico") Then
-                SkinOption._icon = System.Drawing.Icon.ExtractAssociatedIcon(SkinOption._skinPath + "\icon.ico")
+                SkinOption._icon = New System.Drawing.Icon(SkinOption._skinPath + "\icon.ico")
             End If
             Return SkinOption._icon
         End Get
