@@ -35,7 +35,7 @@ Namespace Global.WELVALIX.Basic
         <Extension()>
         Public Function SetTransparent(ByVal image As Image) As Image
             Dim bmp As New Bitmap(image)
-            bmp.MakeTransparent()
+            bmp.MakeTransparent(bmp.GetPixel(0, bmp.Height - 1))
             Return bmp
         End Function
     End Module
