@@ -15,8 +15,8 @@ Public Module Ui
         Return frm
     End Function
 
-    Public Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
-        control.GetType.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {e.GetType}, Nothing).Invoke(control, {e})
+    Public Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+        target.GetType.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {e.GetType}, Nothing).Invoke(target, {e})
     End Sub
 
     Public Function Mouse(ByVal x As Integer, ByVal y As Integer) As MouseEventArgs

@@ -1,0 +1,67 @@
+Imports WELVALIX.Controls
+
+Public Class ButtonControlTests
+    Private Shared Sub AssertPainted(ByVal expected As Color, ByVal button As Control)
+        Application.DoEvents()
+        Assert.Equal(expected.ToArgb, Ui.Painted(button).GetPixel(10, 10).ToArgb)
+    End Sub
+
+    ''' <summary>
+    ''' Normal, hover, pressed, released and disabled pictures of the first set, then of the second
+    ''' set once ButtonState is not "Normal".
+    ''' </summary>
+    <Fact>
+    Public Sub PaintsThePictureOfEachState()
+        Dim button As New ButtonControl With {
+            .MouNormal = Solid(Color.Red), .MouMouseOn = Solid(Color.Lime), .MouMouseDown = Solid(Color.Blue), .MouDisabled = Solid(Color.Gray),
+            .MouNormalChange = Solid(Color.Yellow), .MouMouseOnChange = Solid(Color.Cyan), .MouMouseDownChange = Solid(Color.Magenta), .MouDisabledChange = Solid(Color.Black)}
+        Dim frm As Form = Ui.Show(button)
+        For Each state In {"Normal", "Selected"}
+            button.ButtonState = state
+            Dim colors() As Color = If(state = "Normal", {Color.Red, Color.Lime, Color.Blue, Color.Gray}, {Color.Yellow, Color.Cyan, Color.Magenta, Color.Black})
+            AssertPainted(colors(0), button)
+            Raise(button, "OnMouseEnter", EventArgs.Empty)
+            AssertPainted(colors(1), button)
+            Press(button, 10, 10)
+            AssertPainted(colors(2), button)
+            Release(button, 10, 10)
+            AssertPainted(colors(0), button)
+            button.Enabled = False
+            AssertPainted(colors(3), button)
+            button.Enabled = True
+        Next
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' ImageButton shows its B pictures and SelectedImage while Selected.
+    ''' </summary>
+    <Fact>
+    Public Sub ImageButtonSelectedShowsTheSecondSet()
+        Dim button As New ImageButton With {.MouNormal = Solid(Color.Red), .MouNormalB = Solid(Color.Yellow)}
+        Dim frm As Form = Ui.Show(button)
+        AssertPainted(Color.Red, button)
+        button.Selected = True
+        AssertPainted(Color.Yellow, button)
+        button.SelectedImage = Solid(Color.Blue)
+        AssertPainted(Color.Blue, button)
+        button.Selected = False
+        AssertPainted(Color.Red, button)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CaptionClickRaisesClickAndLabHintHidesIt()
+        Dim button As New ButtonControl With {.Caption = "Play"}
+        Dim clicks As Integer = 0
+        AddHandler button.Click, Sub() clicks += 1
+        Dim frm As Form = Ui.Show(button)
+        ClickAt(button.buttonText, 2, 2)
+        Assert.Equal(1, clicks)
+        Assert.Equal("Play", button.buttonText.Text)
+        Assert.True(button.buttonText.Visible)
+        button.LabHint = True
+        Assert.False(button.buttonText.Visible)
+        frm.Close()
+    End Sub
+End Class
