@@ -28,6 +28,7 @@ Public Class ImagePreviewListTests
         ClickAt(_list.GetItemByIndex(1), 5, 5)
         Assert.Equal(1, _list.SelectedIndex)
         Assert.Same(_list.GetItemByIndex(1), _list.Btn_Delete.Parent)
+        Assert.Equal(0, _list.GetItemByIndex(1).Controls.GetChildIndex(_list.Btn_Delete))
 
         ClickAt(_list.Btn_Delete, 5, 5)
         Assert.Equal({"selected 1", "deleted 1", "selected 0"}, _events)

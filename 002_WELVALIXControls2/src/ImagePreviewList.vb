@@ -337,6 +337,8 @@ Public Class ImagePreviewList
             Me.Btn_Delete.Location = New Point(Me.SelectedItem.Width - Me.Btn_Delete.Width, 0)
             Me.Btn_Delete.Visible = True
             Me.Btn_Delete.Parent = Me.SelectedItem
+            ' The border box joined the picture first; the button goes over it to be seen and clicked.
+            Me.Btn_Delete.BringToFront()
         End If
 
 
