@@ -58,10 +58,12 @@ Public Class ClipProgressBarTests
         Dim left = DirectCast(_bar.FindChild("LeftButtomP_IB"), WELVALIXImageButton)
         Dim right = DirectCast(_bar.FindChild("RightButtomP_IB"), WELVALIXImageButton)
         Press(left, 5, 5)
+        Assert.Same(left.DownImage, left.Image)
         Move(left, 65, 5)
         Assert.Equal(60, left.Left)
         Move(left, 1000, 5)
         Release(left, 1000, 5)
+        Assert.Same(left.UpImage, left.Image)
         Assert.Equal(right.Left - left.Width, left.Left)
 
         Press(right, 5, 5)
