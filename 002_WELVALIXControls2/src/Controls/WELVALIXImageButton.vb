@@ -9,10 +9,6 @@ Namespace Global.WELVALIX.Controls
         Implements IButtonControl
 
         Private _normalImage As Image
-        Private _hoverImage As Image
-        Private _downImage As Image
-        Private _upImage As Image
-        Private _disabledImage As Image
 
         Public Property NormalImage() As Image
             Get
@@ -25,40 +21,9 @@ Namespace Global.WELVALIX.Controls
         End Property
 
         Public Property HoverImage() As Image
-            Get
-                Return _hoverImage
-            End Get
-            Set(ByVal value As Image)
-                _hoverImage = value
-            End Set
-        End Property
-
         Public Property DownImage() As Image
-            Get
-                Return _downImage
-            End Get
-            Set(ByVal value As Image)
-                _downImage = value
-            End Set
-        End Property
-
         Public Property UpImage() As Image
-            Get
-                Return _upImage
-            End Get
-            Set(ByVal value As Image)
-                _upImage = value
-            End Set
-        End Property
-
         Public Property DisabledImage() As Image
-            Get
-                Return _disabledImage
-            End Get
-            Set(ByVal value As Image)
-                _disabledImage = value
-            End Set
-        End Property
 
         Public Property DialogResult() As DialogResult Implements IButtonControl.DialogResult
 
@@ -74,7 +39,7 @@ Namespace Global.WELVALIX.Controls
         ''' NormalImage.
         ''' </summary>
         Private Sub ShowImage(ByVal stateImage As Image)
-            If Not Me.Enabled Then stateImage = _disabledImage
+            If Not Me.Enabled Then stateImage = DisabledImage
             Me.Image = If(stateImage, _normalImage)
         End Sub
 
@@ -88,7 +53,7 @@ Namespace Global.WELVALIX.Controls
 
         Protected Overrides Sub OnMouseEnter(ByVal e As EventArgs)
             MyBase.OnMouseEnter(e)
-            ShowImage(_hoverImage)
+            ShowImage(HoverImage)
         End Sub
 
         Protected Overrides Sub OnMouseLeave(ByVal e As EventArgs)
@@ -98,12 +63,12 @@ Namespace Global.WELVALIX.Controls
 
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
             MyBase.OnMouseDown(e)
-            ShowImage(_downImage)
+            ShowImage(DownImage)
         End Sub
 
         Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
             MyBase.OnMouseUp(e)
-            ShowImage(_upImage)
+            ShowImage(UpImage)
         End Sub
 
         Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
