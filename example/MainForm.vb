@@ -51,7 +51,7 @@ Public Class MainForm
                 AddHandler tile.SettingClick, Sub(name) Console.WriteLine("SettingClick " & name)
                 tiles.Add(tile)
             Next
-            Dim bar As New CustomSideBarItem(g, "Group" & g, "Group " & g, 2, tiles, True)
+            Dim bar As New CustomSideBarItem(g, "Group" & g, "Group " & g, 2, tiles, g = 0)
             SideBar.AddSideBarItem(bar)
             bar.AddSubItem()
         Next

@@ -1,40 +1,40 @@
 Imports WELVALIX.Controls
 
 ''' <summary>
-''' Two groups of 90 px tiles, two columns each, in a bar on a shown form.
+''' Three groups, the first of 90 px tiles in two columns and built expanded, the others built
+''' collapsed, in a bar on a shown form.
 ''' </summary>
 Public Class CustomSideBarTests
     Private ReadOnly _bar As New CustomSideBar With {.Size = New Size(202, 409)}
     Private ReadOnly _tiles As New List(Of CustomSideBarSubItem)
     Private ReadOnly _first As CustomSideBarItem
     Private ReadOnly _second As CustomSideBarItem
+    Private ReadOnly _third As CustomSideBarItem
 
     Public Sub New()
         For i As Integer = 0 To 4
             _tiles.Add(New CustomSideBarSubItem(i, Solid(Color.FromArgb(40 * i, 0, 0), 30, 30), 89, 89, "tile" & i, i))
         Next
         _first = New CustomSideBarItem(1, "first", "First", 2, _tiles, True)
-        _second = New CustomSideBarItem(2, "second", "Second", 2, New List(Of CustomSideBarSubItem), True)
-        _bar.AddSideBarItem(_first, _second)
+        _second = New CustomSideBarItem(2, "second", "Second", 2, New List(Of CustomSideBarSubItem), False)
+        _third = New CustomSideBarItem(3, "third", "Third", 2, New List(Of CustomSideBarSubItem), False)
+        _bar.AddSideBarItem(_first, _second, _third)
         Ui.Show(_bar)
         _first.AddSubItem()
     End Sub
 
     <Fact>
     Public Sub OneGroupExpandsToFillTheBar()
-        Dim full As Integer = _first.Parent.Height - 20 - 2
-        Assert.Equal(full, _first.Height)
-        Assert.Equal({0, full}, {_first.Top, _second.Top})
-        Assert.Equal(20, _second.Height)
+        Assert.Equal({339, 20, 20}, {_first.Height, _second.Height, _third.Height})
+        Assert.Equal({0, 339, 359}, {_first.Top, _second.Top, _third.Top})
 
-        ClickAt(_second, 50, 10)
-        Assert.True(_second.IsExpand)
-        Assert.False(_first.IsExpand)
-        Assert.Equal({0, 20}, {_first.Top, _second.Top})
-        Assert.Equal({20, full}, {_first.Height, _second.Height})
+        ClickAt(_third, 50, 10)
+        Assert.Equal({False, False, True}, {_first.IsExpand, _second.IsExpand, _third.IsExpand})
+        Assert.Equal({0, 20, 40}, {_first.Top, _second.Top, _third.Top})
+        Assert.Equal({20, 20, 339}, {_first.Height, _second.Height, _third.Height})
 
         _bar.Height += 100
-        Assert.Equal(full + 100, _second.Height)
+        Assert.Equal(439, _third.Height)
     End Sub
 
     <Fact>

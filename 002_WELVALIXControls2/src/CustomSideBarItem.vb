@@ -47,6 +47,7 @@ Public Class CustomSideBarItem
     Public Sub New(ByVal classID As Integer, ByVal name As String, ByVal text As String, ByVal subItemCount As Integer, ByVal list As List(Of CustomSideBarSubItem), ByVal isExpand As Boolean)
         MyBase.New()
         Me.IsExpand = isExpand
+        If Not isExpand Then Me.Height = 20
         Me.ClassId = classID
         Me.Name = name
         Me.Text = text
