@@ -3,18 +3,22 @@ Imports WELVALIX.Controls
 Public Class ButtonControlTests
     Private Shared Sub AssertPainted(ByVal expected As Color, ByVal button As Control)
         Application.DoEvents()
-        Assert.Equal(expected.ToArgb, Ui.Painted(button).GetPixel(10, 10).ToArgb)
+        Dim painted As Bitmap = Ui.Painted(button)
+        Assert.Equal(expected.ToArgb, painted.GetPixel(10, 10).ToArgb)
+        Assert.Equal(expected.ToArgb, painted.GetPixel(button.Width * 3 \ 4, 10).ToArgb)
     End Sub
 
     ''' <summary>
     ''' Normal, hover, pressed, released and disabled pictures of the first set, then of the second
-    ''' set once ButtonState is not "Normal".
+    ''' set once ButtonState is not "Normal". Each picture is as high as the button but narrower,
+    ''' and is stretched across its whole width.
     ''' </summary>
     <Fact>
     Public Sub PaintsThePictureOfEachState()
-        Dim button As New ButtonControl With {
-            .MouNormal = Solid(Color.Red), .MouMouseOn = Solid(Color.Lime), .MouMouseDown = Solid(Color.Blue), .MouDisabled = Solid(Color.Gray),
-            .MouNormalChange = Solid(Color.Yellow), .MouMouseOnChange = Solid(Color.Cyan), .MouMouseDownChange = Solid(Color.Magenta), .MouDisabledChange = Solid(Color.Black)}
+        Dim narrow = Function(c As Color) Solid(c, 20, 40)
+        Dim button As New ButtonControl With {.Size = New Size(100, 40),
+            .MouNormal = narrow(Color.Red), .MouMouseOn = narrow(Color.Lime), .MouMouseDown = narrow(Color.Blue), .MouDisabled = narrow(Color.Gray),
+            .MouNormalChange = narrow(Color.Yellow), .MouMouseOnChange = narrow(Color.Cyan), .MouMouseDownChange = narrow(Color.Magenta), .MouDisabledChange = narrow(Color.Black)}
         Dim frm As Form = Ui.Show(button)
         For Each state In {"Normal", "Selected"}
             button.ButtonState = state

@@ -97,8 +97,7 @@ Partial Public Class ButtonControl
         Dim g As Graphics = e.Graphics
 
         ' The picture is drawn into this off-screen bitmap first and then copied to the screen in
-        ' one call. Its full source rectangle is stretched to Width x Height, whatever its own
-        ' size.
+        ' one call. It is stretched to Width x Height, whatever its own size.
         Dim b As New Bitmap(ClientRectangle.Width, ClientRectangle.Height, Imaging.PixelFormat.Format32bppArgb)
         Dim bg As Graphics = Graphics.FromImage(b)
 
@@ -124,18 +123,18 @@ Partial Public Class ButtonControl
                 Select Case MouseEn
                     Case 1
                         If RBtnBmp.Normal IsNot Nothing Then
-                            bg.DrawImage(RBtnBmp.Normal, New Rectangle(0, 0, Width, Height), New Rectangle(0, 0, RBtnBmp.Normal.Width, RBtnBmp.Normal.Height), GraphicsUnit.Pixel)
+                            bg.DrawImage(RBtnBmp.Normal, New Rectangle(0, 0, Width, Height))
                             g.DrawImage(b, 0, 0)
                             g.ResetTransform()
                         End If
                     Case 2
                         If RBtnBmp.MouseDown IsNot Nothing Then
-                            bg.DrawImage(RBtnBmp.MouseDown, New Rectangle(0, 0, Width, Height), New Rectangle(0, 0, RBtnBmp.MouseDown.Width, RBtnBmp.MouseDown.Height), GraphicsUnit.Pixel)
+                            bg.DrawImage(RBtnBmp.MouseDown, New Rectangle(0, 0, Width, Height))
                             g.DrawImage(b, 0, 0)
                         End If
                     Case 4
                         If RBtnBmp.MouseOn IsNot Nothing Then
-                            bg.DrawImage(RBtnBmp.MouseOn, New Rectangle(0, 0, Width, Height), New Rectangle(0, 0, RBtnBmp.MouseOn.Width, RBtnBmp.MouseOn.Height), GraphicsUnit.Pixel)
+                            bg.DrawImage(RBtnBmp.MouseOn, New Rectangle(0, 0, Width, Height))
                             g.DrawImage(b, 0, 0)
                         End If
                 End Select
@@ -143,17 +142,17 @@ Partial Public Class ButtonControl
                 Select Case MouseEnChange
                     Case 1
                         If RBtnBmpChange.Normal IsNot Nothing Then
-                            bg.DrawImage(RBtnBmpChange.Normal, New Rectangle(0, 0, Width, Height), New Rectangle(0, 0, RBtnBmpChange.Normal.Width, RBtnBmpChange.Normal.Height), GraphicsUnit.Pixel)
+                            bg.DrawImage(RBtnBmpChange.Normal, New Rectangle(0, 0, Width, Height))
                             g.DrawImage(b, 0, 0)
                         End If
                     Case 2
                         If RBtnBmpChange.MouseDown IsNot Nothing Then
-                            bg.DrawImage(RBtnBmpChange.MouseDown, New Rectangle(0, 0, Width, Height), New Rectangle(0, 0, RBtnBmpChange.MouseDown.Width, RBtnBmpChange.MouseDown.Height), GraphicsUnit.Pixel)
+                            bg.DrawImage(RBtnBmpChange.MouseDown, New Rectangle(0, 0, Width, Height))
                             g.DrawImage(b, 0, 0)
                         End If
                     Case 4
                         If RBtnBmpChange.MouseOn IsNot Nothing Then
-                            bg.DrawImage(RBtnBmpChange.MouseOn, New Rectangle(0, 0, Width, Height), New Rectangle(0, 0, RBtnBmpChange.MouseOn.Width, RBtnBmpChange.MouseOn.Height), GraphicsUnit.Pixel)
+                            bg.DrawImage(RBtnBmpChange.MouseOn, New Rectangle(0, 0, Width, Height))
                             g.DrawImage(b, 0, 0)
                         End If
                 End Select
@@ -161,12 +160,12 @@ Partial Public Class ButtonControl
         Else
             If ButtonState = "Normal" OrElse ButtonState Is Nothing Then
                 If RBtnBmp.Disabled IsNot Nothing Then
-                    bg.DrawImage(RBtnBmp.Disabled, New Rectangle(0, 0, Width, Height), New Rectangle(0, 0, RBtnBmp.Disabled.Width, RBtnBmp.Disabled.Height), GraphicsUnit.Pixel)
+                    bg.DrawImage(RBtnBmp.Disabled, New Rectangle(0, 0, Width, Height))
                     g.DrawImage(b, 0, 0)
                 End If
             Else
                 If RBtnBmpChange.Disabled IsNot Nothing Then
-                    bg.DrawImage(RBtnBmpChange.Disabled, New Rectangle(0, 0, Width, Height), New Rectangle(0, 0, RBtnBmpChange.Disabled.Width, RBtnBmpChange.Disabled.Height), GraphicsUnit.Pixel)
+                    bg.DrawImage(RBtnBmpChange.Disabled, New Rectangle(0, 0, Width, Height))
                     g.DrawImage(b, 0, 0)
                 End If
             End If
