@@ -12,16 +12,22 @@ Public Class ClipProgressBarTests
         Ui.Show(_bar)
     End Sub
 
-    <Fact>
-    Public Sub PlayMovesTheThumbUntilTheEnd()
+    ''' <summary>
+    ''' One second a tick, also when the video has more seconds than the bar has pixels.
+    ''' </summary>
+    <Theory>
+    <InlineData(100)>
+    <InlineData(300)>
+    Public Sub PlayMovesTheThumbUntilTheEnd(ByVal videoSecond As Integer)
+        _bar.VideoSecond = videoSecond
         _bar.timer_Scoll.Start()
-        For tick As Integer = 1 To 110
+        For tick As Integer = 1 To videoSecond + 10
             Raise(_bar.timer_Scoll, "OnTick", EventArgs.Empty)
         Next
-        Assert.Equal(100, _seconds.Count)
+        Assert.Equal(videoSecond, _seconds.Count)
         Assert.Equal(1, _seconds(0))
         Assert.True(_seconds.Zip(_seconds.Skip(1), Function(a, b) b > a).All(Function(rising) rising))
-        Assert.Equal(100, _bar.CurrentSecond)
+        Assert.Equal(videoSecond, _bar.CurrentSecond)
         Assert.Equal(200, _bar.BtnRect.Left)
         Assert.False(_bar.timer_Scoll.Enabled)
     End Sub

@@ -359,6 +359,7 @@ Partial Public Class ClipProgressBar
             Dim gre As Graphics = Graphics.FromImage(greBitmap)
             gre.FillRectangle(texBrush, New Rectangle(0, 0, greBitmap.Width, greBitmap.Height))
             e.Graphics.DrawImage(greBitmap, rec, New Rectangle(0, 0, greBitmap.Width, greBitmap.Height), GraphicsUnit.Pixel)
+            texBrush.Dispose()
             gre.Dispose()
             greBitmap.Dispose()
             ' The played part is drawn only once the thumb has passed the left cap, which keeps
@@ -371,6 +372,7 @@ Partial Public Class ClipProgressBar
 
                 rec = New Rectangle(_PlanLeft.Width, 3, bitMap.Width, bitMap.Height)
                 e.Graphics.DrawImage(bitMap, rec, New Rectangle(0, 0, bitMap.Width, bitMap.Height), GraphicsUnit.Pixel)
+                texBrush.Dispose()
                 gre2.Dispose()
                 bitMap.Dispose()
             End If
@@ -424,22 +426,18 @@ Partial Public Class ClipProgressBar
             timer_Scoll.Stop()
             Exit Sub
         End If
-        ' Each tick moves the thumb by span \ _videoSecond pixels, where span is Width -
-        ' BtnRect.Width. For example, width 484 and thumb 17 give a span of 467, so a 100-second
-        ' video moves 4 px per tick. _videoSecond must be nonzero before the timer runs, because
-        ' integer division by zero throws. If the span is smaller than _videoSecond, the step is 0
-        ' and the thumb stays put.
-        Me.BtnRect = New Rectangle(BtnRect.Left + ((Me.Width - BtnRect.Width) \ _videoSecond), 0, BtnRect.Width, BtnRect.Height)
+        ' Each tick is one second, and the thumb goes to that second's share of the span (Width -
+        ' BtnRect.Width). For example, width 484 and thumb 17 give a span of 467, so second 50 of
+        ' a 100-second video sits at 233. _videoSecond must be nonzero before the timer runs,
+        ' because integer division by zero throws.
+        Me.BtnRect = New Rectangle(((_currentSecond + 1) * (Me.Width - BtnRect.Width)) \ _videoSecond, 0, BtnRect.Width, BtnRect.Height)
         ' This clamps the thumb flush with the right end, so the check at the top of the next tick
         ' stops the timer.
         If BtnRect.Left >= (Me.Width - BtnRect.Width) Then
             Me.BtnRect = New Rectangle((Me.Width - BtnRect.Width), 0, BtnRect.Width, BtnRect.Height)
         End If
         Me.Invalidate()
-        ' "/" is floating division, and the result is rounded into an Integer. For example, left
-        ' 233, span 467 and 100 s give 49.89, which becomes 50. Width must exceed BtnRect.Width,
-        ' or the division yields a value that cannot convert to Integer.
-        Me.CurrentSecond = (_videoSecond * Math.Abs(BtnRect.Left)) / (Me.Width - BtnRect.Width)
+        Me.CurrentSecond += 1
         RaiseEvent ScollLactionChange(CurrentSecond)
     End Sub
 
