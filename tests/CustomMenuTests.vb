@@ -33,6 +33,10 @@ Public Class CustomMenuTests
         Assert.Equal(2, changes)
         Assert.False(DirectCast(items(2), ToolStripMenuItem).Checked)
 
+        ' A new file's streams replace the old ones.
+        _first.SetAudioStreamArr(New Dictionary(Of Integer, String) From {{7, "Deutsch"}}, 7, False, True)
+        Assert.Equal({"mute", "Deutsch"}, Tracks(_first).Cast(Of ToolStripMenuItem).Select(Function(i) i.Text))
+
         _second.SetAudioStreamArr(New Dictionary(Of Integer, String) From {{3, "English"}}, 3, True, True)
         Assert.Equal(-1, _second.AudioStreamIndex)
         Assert.True(DirectCast(Tracks(_second)(0), ToolStripMenuItem).Checked)

@@ -97,11 +97,11 @@ Imports WELVALIX.Controls
             ' ends up checked.
             If audioDisable Then selectedIndex = -1
             _isVideo = isVideo
-            ' Mute is added first so it sits at the top of the menu.
+            ' A new set replaces the old one. Mute is added first so it sits at the top of the menu.
+            cmsAudioStreamSelect.Items.Clear()
             If isVideo Then AddToolStripMenuItem("mute", selectedIndex, -1)
 
-            ' Items are appended without clearing, so a second call adds another full set. A null
-            ' or empty dictionary changes nothing, not even the video flag.
+            ' A null or empty dictionary changes nothing, not even the video flag.
             For Each item As Integer In streams.Keys
                 AddToolStripMenuItem(streams(item), selectedIndex, item)
             Next
