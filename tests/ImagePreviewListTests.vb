@@ -38,6 +38,9 @@ Public Class ImagePreviewListTests
         _list.Clear()
         Assert.Equal(-1, _list.SelectedIndex)
         Assert.Equal(0, _list.Pan_ShowPic.Controls.Count)
+        _list.AddImage(Solid(Color.Red))
+        ClickAt(_list.GetItemByIndex(0), 5, 5)
+        Assert.Same(_list.GetItemByIndex(0), _list.Btn_Delete.Parent)
     End Sub
 
     ''' <summary>

@@ -246,8 +246,10 @@ Public Class ImagePreviewList
 
     Public Sub Clear()
         ' Clearing the selection first detaches the border box before the pictures are disposed,
-        ' and raises SelectedChanged with index -1.
+        ' and raises SelectedChanged with index -1. The delete button is detached too, so it
+        ' outlives the picture it sat on.
         Me.SelectedItem = Nothing
+        Me.Btn_Delete.Parent = Nothing
         Me.Pan_ShowPic.Controls.Clear()
         While Me._imageList.Count <> 0
             Me._imageList.Item(0).Dispose()
