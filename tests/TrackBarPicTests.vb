@@ -34,5 +34,17 @@ Public Class TrackBarPicTests
         Press(_track, 175, 5)
         Assert.Equal(167, _track.ScollX)
         Assert.Equal(255, _track.ScollTranValue)
+
+        ' Dragging on past either end moves the value only as far as the thumb goes.
+        Press(_track, 165, 5)
+        Press(_track, 166, 5)
+        Move(_track, 177, 5)
+        Assert.Equal(167, _track.ScollX)
+        Assert.Equal(255, _track.ScollTranValue)
+        Press(_track, 2, 5)
+        Press(_track, 12, 5)
+        Move(_track, 3, 5)
+        Assert.Equal(0, _track.ScollX)
+        Assert.Equal(0, _track.ScollTranValue)
     End Sub
 End Class

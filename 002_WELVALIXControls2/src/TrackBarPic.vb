@@ -76,15 +76,16 @@ Public Class TrackBarPic
     End Sub
 
     Private Sub TrackBarPic_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
-        ' The thumb is dragged only while the pointer is on it and the left button is held.
+        ' The thumb is dragged only while the pointer is on it and the left button is held. The
+        ' value follows where the thumb ends up, so a drag clamped at either end gives 0 or 255.
         If (Me.isMouseScoll(e) AndAlso ((Me.ScollX > Me.ScollStartX) OrElse (Me.ScollX = Me.ScollStartX)) AndAlso ((Me.ScollX < Me.ScollEndX) OrElse (Me.ScollX = Me.ScollEndX)) AndAlso Me.IsScoll) Then
             If ((e.X - Me.ScollMouseUpPointX) > 0) Then
                 Me.ScollX = If(((Me.ScollX + Math.Abs(Fix((e.X - Me.ScollMouseUpPointX)))) > Me.ScollEndX), Me.ScollEndX, (Me.ScollX + Math.Abs(Fix((e.X - Me.ScollMouseUpPointX)))))
-                Me.ScollTranValue = CInt((Me.ScollTranValue + CDbl((Math.Abs(Fix((e.X - Me.ScollMouseUpPointX))) * 255)) / CDbl(Me.ScollEndX)))
+                Me.ScollTranValue = CInt(CDbl(Me.ScollX * 255) / CDbl(Me.ScollEndX))
             End If
             If ((e.X - Me.ScollMouseUpPointX) < 0) Then
                 Me.ScollX = If(((Me.ScollX - Math.Abs(Fix((e.X - Me.ScollMouseUpPointX)))) < Me.ScollStartX), Me.ScollStartX, (Me.ScollX - Math.Abs(Fix((e.X - Me.ScollMouseUpPointX)))))
-                Me.ScollTranValue = CInt(Me.ScollTranValue - ((Math.Abs(Fix((e.X - Me.ScollMouseUpPointX))) * 255) / Me.ScollEndX))
+                Me.ScollTranValue = CInt(CDbl(Me.ScollX * 255) / CDbl(Me.ScollEndX))
             End If
             ' Storing the last X keeps each move an increment from the previous event.
             Me.ScollMouseUpPointX = e.X
