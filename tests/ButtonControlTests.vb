@@ -63,6 +63,8 @@ Public Class ButtonControlTests
         ClickAt(button.buttonText, 2, 2)
         Assert.Equal(1, clicks)
         Assert.Equal("Play", button.buttonText.Text)
+        button.Caption = "Playing now"
+        Assert.Equal((button.Width - button.buttonText.Width) \ 2, button.buttonText.Left)
         Assert.True(button.buttonText.Visible)
         button.LabHint = True
         Assert.False(button.buttonText.Visible)

@@ -36,7 +36,7 @@ Partial Public Class ButtonControl
     ''' </summary>
     Private Sub ButtonControl_EnabledChanged(sender As Object, e As System.EventArgs) Handles Me.EnabledChanged
         If Me.Enabled Then
-            If ButtonState <> "Normal" Then
+            If ButtonState <> "Normal" AndAlso ButtonState IsNot Nothing Then
                 If RBtnBmpChange.Normal IsNot Nothing Then
                     MouseEnChange = 1
                     Me.Refresh()
@@ -48,7 +48,7 @@ Partial Public Class ButtonControl
                 End If
             End If
         Else
-            If ButtonState = "Normal" Then
+            If ButtonState = "Normal" OrElse ButtonState Is Nothing Then
                 If RBtnBmp.Disabled IsNot Nothing Then
                     MouseEn = 5
                     Me.Refresh()
@@ -180,8 +180,8 @@ Partial Public Class ButtonControl
 #Region " Управление текстом на кнопке "
     ''' <summary>
     ''' Integer centering. For example, a 127x52 control with a 12-pixel-high, 0-wide label gives
-    ''' Top = (52 - 12) \ 2 = 20 and Left = 127 \ 2 = 63. It is recomputed only here and in the
-    ''' constructor, not when Caption changes.
+    ''' Top = (52 - 12) \ 2 = 20 and Left = 127 \ 2 = 63. It is recomputed here, in the
+    ''' constructor and when Caption changes.
     ''' </summary>
     Private Sub ButtonControl_Resize(sender As Object, e As System.EventArgs) Handles Me.Resize
         buttonText.Top = (Me.Height - buttonText.Height) \ 2
@@ -213,6 +213,7 @@ Partial Public Class ButtonControl
         Set(value As String)
             _SetCaption = value
             buttonText.Text = _SetCaption
+            ButtonControl_Resize(Me, EventArgs.Empty)
         End Set
         Get
             Return _SetCaption
