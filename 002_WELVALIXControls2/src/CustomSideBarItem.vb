@@ -160,6 +160,7 @@ Public Class CustomSideBarItem
             e.Graphics.DrawImage(My.Resources.Up_bt1, 10, 5, 4, 7)
         End If
         e.Graphics.DrawString(Me.Text, Me.Font, Brushes.SteelBlue, 20, 3)
+        p.Dispose()
     End Sub
     Private Sub innerPanel_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
     End Sub

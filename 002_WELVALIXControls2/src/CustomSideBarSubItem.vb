@@ -229,8 +229,13 @@ Public Class CustomSideBarSubItem
             Me.Controls.Add(Setting_IB)
             Setting_IB.Enabled = Me.Enabled
         End If
-        ' The thumbnail is inset 4 pixels on each side and rebuilt on every paint.
-        e.Graphics.DrawImage(ThumbAsJPG(_subItemImage, _imageWidth - 8, _imageHeight - 8), New Point(4, 4)) '画图
+        ' The thumbnail is inset 4 pixels on each side and rebuilt, then disposed, on every paint.
+        Using thumb As Bitmap = ThumbAsJPG(_subItemImage, _imageWidth - 8, _imageHeight - 8)
+            e.Graphics.DrawImage(thumb, New Point(4, 4)) '画图
+        End Using
+        graphics1.Dispose()
+        mybrush.Dispose()
+        myfont.Dispose()
     End Sub
 
     Private Sub Setting_IB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

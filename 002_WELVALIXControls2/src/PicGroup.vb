@@ -338,21 +338,34 @@ Public Class PicGroupItem
         Dim imageRect As New Rectangle(0, 0, ImageWidth, ImageHeight)
         Dim whiteBrush As New SolidBrush(Color.Black)
         Dim myFont As New Font("Microsoft Sans Serif", CSng(8))
-        Me.CreateGraphics()
-        e.Graphics.DrawImage(If(objPicGroup.SubItemCount = 2, My.Resources.bt_ddt_p1, My.Resources.bt_dt_p1), imageRect)
+        Me.CreateGraphics().Dispose()
+        ' Each My.Resources picture is a new copy, so it is disposed once drawn.
+        Using skin As Bitmap = If(objPicGroup.SubItemCount = 2, My.Resources.bt_ddt_p1, My.Resources.bt_dt_p1)
+            e.Graphics.DrawImage(skin, imageRect)
+        End Using
 
         If isMouseOn Then
-            e.Graphics.DrawImage(If(objPicGroup.SubItemCount = 2, My.Resources.bt_ddt_p2, My.Resources.bt_dt_p2), imageRect)
+            Using skin As Bitmap = If(objPicGroup.SubItemCount = 2, My.Resources.bt_ddt_p2, My.Resources.bt_dt_p2)
+                e.Graphics.DrawImage(skin, imageRect)
+            End Using
         End If
         If Not (isMouseOn OrElse objPicGroup.NextSelectSubItem Is Me) Then
-            e.Graphics.DrawImage(If(objPicGroup.SubItemCount = 2, My.Resources.bt_ddt_p1, My.Resources.bt_dt_p1), imageRect)
+            Using skin As Bitmap = If(objPicGroup.SubItemCount = 2, My.Resources.bt_ddt_p1, My.Resources.bt_dt_p1)
+                e.Graphics.DrawImage(skin, imageRect)
+            End Using
         End If
         If _isMouseDown Then
-            e.Graphics.DrawImage(If(objPicGroup.SubItemCount = 2, My.Resources.bt_ddt_p3, My.Resources.bt_dt_p3), imageRect)
+            Using skin As Bitmap = If(objPicGroup.SubItemCount = 2, My.Resources.bt_ddt_p3, My.Resources.bt_dt_p3)
+                e.Graphics.DrawImage(skin, imageRect)
+            End Using
         End If
         ' The thumbnail is 10 px smaller than the image and sits at (5,5), leaving a 5 px frame.
         ' Example: a 100x80 image gets a 90x70 thumbnail. ItemImage must be set.
-        e.Graphics.DrawImage(PicGroupItem.ThumbAsJPG(_itemImage, _imageWidth - 10, _imageHeight - 10), New Point(5, 5))
+        Using thumb As Bitmap = PicGroupItem.ThumbAsJPG(_itemImage, _imageWidth - 10, _imageHeight - 10)
+            e.Graphics.DrawImage(thumb, New Point(5, 5))
+        End Using
+        whiteBrush.Dispose()
+        myFont.Dispose()
 
     End Sub
 
