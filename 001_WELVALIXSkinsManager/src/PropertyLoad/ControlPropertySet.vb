@@ -10,8 +10,9 @@ Namespace PropertyLoad
 
             Dim c As Control = TryCast(control, Control)
             ' Walks up the parent chain until it finds a Form. The control itself counts if it is
-            ' a Form. A chain without a Form ends at the top and leaves owner as Nothing.
-            While owner Is Nothing
+            ' a Form. A chain without a Form, or a component that is not a Control, leaves owner
+            ' as Nothing.
+            While owner Is Nothing AndAlso c IsNot Nothing
                 owner = TryCast(c, Form)
                 c = c.Parent
 
