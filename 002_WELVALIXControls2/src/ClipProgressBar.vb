@@ -430,14 +430,14 @@ Partial Public Class ClipProgressBar
         ' BtnRect.Width). For example, width 484 and thumb 17 give a span of 467, so second 50 of
         ' a 100-second video sits at 233. _videoSecond must be nonzero before the timer runs,
         ' because integer division by zero throws.
-        Me.BtnRect = New Rectangle(((_currentSecond + 1) * (Me.Width - BtnRect.Width)) \ _videoSecond, 0, BtnRect.Width, BtnRect.Height)
+        Me.CurrentSecond += 1
+        Me.BtnRect = New Rectangle((_currentSecond * (Me.Width - BtnRect.Width)) \ _videoSecond, 0, BtnRect.Width, BtnRect.Height)
         ' This clamps the thumb flush with the right end, so the check at the top of the next tick
         ' stops the timer.
         If BtnRect.Left >= (Me.Width - BtnRect.Width) Then
             Me.BtnRect = New Rectangle((Me.Width - BtnRect.Width), 0, BtnRect.Width, BtnRect.Height)
         End If
         Me.Invalidate()
-        Me.CurrentSecond += 1
         RaiseEvent ScollLactionChange(CurrentSecond)
     End Sub
 
