@@ -27,13 +27,9 @@ Public Class TrackBarPic
     End Sub
 
     Private Function isMouseScoll(ByVal e As System.Windows.Forms.MouseEventArgs) As Boolean
-        Dim flag As Boolean = False
         ' This is the hit test for the thumb: SWidth wide, THeight tall, starting at ScollX.
         Dim rect As New Drawing.Rectangle(Me.ScollX, 0, Me.SWidth, Me.THeight)
-        If rect.Contains(e.X, e.Y) Then
-            flag = True
-        End If
-        Return flag
+        Return rect.Contains(e.X, e.Y)
     End Function
 
     Private Sub TrackBarPic_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -61,10 +57,10 @@ Public Class TrackBarPic
                     If (e.X > Me._scollX) Then
                         ' The value moves by the distance scaled to 0-255. Example: a 50 px jump
                         ' with ScollEndX 167 adds about 76.
-                        Me.ScollTranValue = CInt((Me.ScollTranValue + CDbl((Math.Abs(Fix((e.X - Me._scollX))) * 255)) / CDbl(Me.ScollEndX)))
+                        Me.ScollTranValue = CInt(Me.ScollTranValue + Math.Abs(e.X - Me._scollX) * 255 / Me.ScollEndX)
                     End If
                     If (e.X < Me._scollX) Then
-                        Me.ScollTranValue = CInt((Me.ScollTranValue - CDbl((Math.Abs(Fix((e.X - Me._scollX))) * 255)) / CDbl(Me.ScollEndX)))
+                        Me.ScollTranValue = CInt(Me.ScollTranValue - Math.Abs(e.X - Me._scollX) * 255 / Me.ScollEndX)
                     End If
                     Me.ScollX = e.X
                 End If
@@ -78,14 +74,14 @@ Public Class TrackBarPic
     Private Sub TrackBarPic_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         ' The thumb is dragged only while the pointer is on it and the left button is held. The
         ' value follows where the thumb ends up, so a drag clamped at either end gives 0 or 255.
-        If (Me.isMouseScoll(e) AndAlso ((Me.ScollX > Me.ScollStartX) OrElse (Me.ScollX = Me.ScollStartX)) AndAlso ((Me.ScollX < Me.ScollEndX) OrElse (Me.ScollX = Me.ScollEndX)) AndAlso Me.IsScoll) Then
+        If Me.isMouseScoll(e) AndAlso Me.ScollX >= Me.ScollStartX AndAlso Me.ScollX <= Me.ScollEndX AndAlso Me.IsScoll Then
             If ((e.X - Me.ScollMouseUpPointX) > 0) Then
-                Me.ScollX = If(((Me.ScollX + Math.Abs(Fix((e.X - Me.ScollMouseUpPointX)))) > Me.ScollEndX), Me.ScollEndX, (Me.ScollX + Math.Abs(Fix((e.X - Me.ScollMouseUpPointX)))))
-                Me.ScollTranValue = CInt(CDbl(Me.ScollX * 255) / CDbl(Me.ScollEndX))
+                Me.ScollX = If(Me.ScollX + Math.Abs(e.X - Me.ScollMouseUpPointX) > Me.ScollEndX, Me.ScollEndX, Me.ScollX + Math.Abs(e.X - Me.ScollMouseUpPointX))
+                Me.ScollTranValue = CInt(Me.ScollX * 255 / Me.ScollEndX)
             End If
             If ((e.X - Me.ScollMouseUpPointX) < 0) Then
-                Me.ScollX = If(((Me.ScollX - Math.Abs(Fix((e.X - Me.ScollMouseUpPointX)))) < Me.ScollStartX), Me.ScollStartX, (Me.ScollX - Math.Abs(Fix((e.X - Me.ScollMouseUpPointX)))))
-                Me.ScollTranValue = CInt(CDbl(Me.ScollX * 255) / CDbl(Me.ScollEndX))
+                Me.ScollX = If(Me.ScollX - Math.Abs(e.X - Me.ScollMouseUpPointX) < Me.ScollStartX, Me.ScollStartX, Me.ScollX - Math.Abs(e.X - Me.ScollMouseUpPointX))
+                Me.ScollTranValue = CInt(Me.ScollX * 255 / Me.ScollEndX)
             End If
             ' Storing the last X keeps each move an increment from the previous event.
             Me.ScollMouseUpPointX = e.X
