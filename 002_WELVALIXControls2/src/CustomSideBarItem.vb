@@ -150,7 +150,6 @@ Public Class CustomSideBarItem
 
     Private Sub CustomSideBarItem_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
         e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-        Dim p As New Pen(Color.FromArgb(215, 240, 255))
         e.Graphics.DrawImage(My.Resources.Frm, New Rectangle(0, 0, 200, 20))
         ' The arrow points down (7 by 4) when the group is expanded and sideways (4 by 7) when it
         ' is collapsed.
@@ -160,7 +159,6 @@ Public Class CustomSideBarItem
             e.Graphics.DrawImage(My.Resources.Up_bt1, 10, 5, 4, 7)
         End If
         e.Graphics.DrawString(Me.Text, Me.Font, Brushes.SteelBlue, 20, 3)
-        p.Dispose()
     End Sub
     Private Sub innerPanel_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
     End Sub

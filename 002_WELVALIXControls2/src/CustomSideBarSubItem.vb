@@ -203,9 +203,6 @@ Public Class CustomSideBarSubItem
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
         Dim rect As New Rectangle(0, 0, ImageWidth, ImageHeight)
-        Dim mybrush As New SolidBrush(Color.Black)
-        Dim myfont As New Font("Microsoft Sans Serif", 8)
-        Dim graphics1 As Graphics = Me.CreateGraphics()
         If _isMouseDown OrElse _isFirst Then
             e.Graphics.DrawImage(My.Resources.Backg_3, rect)
         Else
@@ -233,9 +230,6 @@ Public Class CustomSideBarSubItem
         Using thumb As Bitmap = ThumbAsJPG(_subItemImage, _imageWidth - 8, _imageHeight - 8)
             e.Graphics.DrawImage(thumb, New Point(4, 4)) '画图
         End Using
-        graphics1.Dispose()
-        mybrush.Dispose()
-        myfont.Dispose()
     End Sub
 
     Private Sub Setting_IB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -275,8 +269,6 @@ Public Class CustomSideBarSubItem
     ''' constructor.
     ''' </summary>
     Public Shared Function ThumbAsJPG(ByVal OriginImage As Image, ByVal DestWidth As Integer, ByVal DestHeight As Integer) As Bitmap
-        '图片格式化
-        Dim ImgFormat As System.Drawing.Imaging.ImageFormat = OriginImage.RawFormat
         ''得到图片的原始尺寸
         Dim w As Integer = OriginImage.Width
         Dim h As Integer = OriginImage.Height

@@ -154,8 +154,6 @@ Public Class ImagePreviewList
         AddHandler Me.SelectedChanged, AddressOf Me.ImagePreviewList_SelectedChanged
         Me.DoubleBuffered = True
 
-        Dim resource As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ImagePreviewList))
-
         Me.Pic_BorderBox = New PictureBox
         Me.Pic_BorderBox.Location = New System.Drawing.Point(0, 0)
         Me.Pic_BorderBox.SizeMode = PictureBoxSizeMode.StretchImage
@@ -372,9 +370,6 @@ Public Class ImagePreviewList
     End Sub
 
     Protected Overrides Sub OnPaint(e As System.Windows.Forms.PaintEventArgs)
-
-        Dim pic As PictureBox = Me.SelectedItem
-
         MyBase.OnPaint(e)
     End Sub
 

@@ -336,9 +336,6 @@ Public Class PicGroupItem
 
         MyBase.OnPaint(e)
         Dim imageRect As New Rectangle(0, 0, ImageWidth, ImageHeight)
-        Dim whiteBrush As New SolidBrush(Color.Black)
-        Dim myFont As New Font("Microsoft Sans Serif", CSng(8))
-        Me.CreateGraphics().Dispose()
         ' Each My.Resources picture is a new copy, so it is disposed once drawn.
         Using skin As Bitmap = If(objPicGroup.SubItemCount = 2, My.Resources.bt_ddt_p1, My.Resources.bt_dt_p1)
             e.Graphics.DrawImage(skin, imageRect)
@@ -364,8 +361,6 @@ Public Class PicGroupItem
         Using thumb As Bitmap = PicGroupItem.ThumbAsJPG(_itemImage, _imageWidth - 10, _imageHeight - 10)
             e.Graphics.DrawImage(thumb, New Point(5, 5))
         End Using
-        whiteBrush.Dispose()
-        myFont.Dispose()
 
     End Sub
 
@@ -380,7 +375,6 @@ Public Class PicGroupItem
     ''' throw.
     ''' </summary>
     Public Shared Function ThumbAsJPG(ByVal OriginImage As Image, ByVal DestWidth As Integer, ByVal DestHeight As Integer) As Bitmap
-        Dim thisFormat As System.Drawing.Imaging.ImageFormat = OriginImage.RawFormat
         Dim o_width As Integer = OriginImage.Width
         Dim o_height As Integer = OriginImage.Height
 
