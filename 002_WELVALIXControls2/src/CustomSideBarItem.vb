@@ -114,7 +114,6 @@ Public Class CustomSideBarItem
     ''' not be zero, because integer Mod and \ by zero throw.
     ''' </summary>
     Public Sub AddSubItem()
-        Dim temListSubItem As List(Of CustomSideBarSubItem)
         Dim itemCount As Integer
         Dim index As Integer
         Dim item As CustomSideBarSubItem
@@ -124,17 +123,15 @@ Public Class CustomSideBarItem
             Me.innerPanel.VerticalScroll.Value = 0
         End If
         If ListSubItem.Count <> 0 Then
-            temListSubItem = New List(Of CustomSideBarSubItem)
             itemCount = ListSubItem.Count
             For index = 0 To itemCount - 1
                 item = ListSubItem(index)
                 item.Parent = Me.innerPanel
                 item.SideBarItem = Me
-                ' The tile count so far equals the index. With two columns and 90-pixel tiles, the
-                ' fourth tile gets Left = (3 Mod 2) * 92 + 2 = 94 and sits in row 3 \ 2 = 1.
-                item.Left = (temListSubItem.Count Mod _subItemCount) * (item.Width + 2) + 2
-                item.Top = (temListSubItem.Count \ _subItemCount) * (item.Height + 2) + 2
-                temListSubItem.Add(item)
+                ' With two columns and 90-pixel tiles, the fourth tile (index 3) gets Left =
+                ' (3 Mod 2) * 92 + 2 = 94 and sits in row 3 \ 2 = 1.
+                item.Left = (index Mod _subItemCount) * (item.Width + 2) + 2
+                item.Top = (index \ _subItemCount) * (item.Height + 2) + 2
             Next
         End If
     End Sub

@@ -72,7 +72,7 @@ Public Class ImagePreviewList
             ' timer runs only while the speed is nonzero.
             If Pic_Roll.Visible = False Then value = 0
             Me.moveSpeed_ = value
-            Me.Timer_ImageMove.Enabled = IIf(Me.moveSpeed_ = 0, False, True)
+            Me.Timer_ImageMove.Enabled = Me.moveSpeed_ <> 0
         End Set
     End Property
 
@@ -168,11 +168,8 @@ Public Class ImagePreviewList
 
         ' ElementImgSize must be set before adding images, or the picture has zero size.
         Dim pic As PictureBox = New PictureBox With {.Size = Me.ElementImgSize}
-        Dim pos As Integer = 0
-        For Each item In _imageList
-            pos += 1
-        Next
-        ' pos equals the current item count, so x = n * (w + s) + s. Example: the third image with
+        Dim pos As Integer = Me._imageList.Count
+        ' With n pictures already in the list, x = n * (w + s) + s. Example: the third image with
         ' w 80 and s 2 lands at 2 * 82 + 2 = 166.
         pic.Location = New System.Drawing.Point(pos * (pic.Width + Me.ElementSpacing) + Me.ElementSpacing, 0)
         AddHandler pic.Click, AddressOf pbTemp_Click
@@ -190,11 +187,7 @@ Public Class ImagePreviewList
     Public Sub AddImage(ByVal img As Image)
 
         Dim pic As PictureBox = New PictureBox With {.Size = Me.ElementImgSize}
-        Dim pos As Integer = 0
-
-        For Each item In _imageList
-            pos += 1
-        Next
+        Dim pos As Integer = Me._imageList.Count
         pic.Location = New System.Drawing.Point(pos * (pic.Width + Me.ElementSpacing) + Me.ElementSpacing, 0)
         AddHandler pic.Click, AddressOf pbTemp_Click
         pic.BackColor = Color.Black
@@ -405,9 +398,7 @@ Public Class ImagePreviewList
         If Me.RollPicIsMouseDown Then
             ' e.X is relative to the handle, which moves with the pointer, so this is the drift
             ' from the point where the handle was grabbed.
-            Dim tempValue As Integer = e.X - Me.MouseOldX
-
-            Me.RollPicLocationX += tempValue
+            Me.RollPicLocationX += e.X - Me.MouseOldX
 
         End If
     End Sub

@@ -28,8 +28,7 @@ Public Class PicGroup
         ' Left and Top of child controls are measured from the scrolled view, so the view goes
         ' back to the origin first and positions are then counted from the top of the content.
         If Me.VerticalScroll.Visible Then
-            Dim pol As New Point(0, 0)
-            Me.AutoScrollPosition = pol
+            Me.AutoScrollPosition = New Point(0, 0)
         End If
 
         ' ListSubItem must be set before this is called. An empty list lays nothing out and leaves
@@ -46,7 +45,6 @@ Public Class PicGroup
                 leftPlus = (Me.Width - (((Me._subItemCount * (_listSubItem(0).Width + 4)) - 4))) >> 1
 
             End If
-            Dim tempIndex As Integer = 0
             For i As Integer = 0 To itemCount - 1
                 Dim objSubItem As PicGroupItem = _listSubItem(i)
                 ' Setting Parent places the item in Controls. objPicGroup is needed because the
@@ -57,9 +55,8 @@ Public Class PicGroup
                 ' SubItemCount, with a 4 px gap across, a 2 px gap down and a 2 px top margin.
                 ' Example: index 4 with 3 per row lands in column 1, row 1. SubItemCount must be
                 ' at least 1, because zero makes these integer divisions throw.
-                objSubItem.Left = ((tempIndex Mod Me._subItemCount) * (objSubItem.Width + 4)) + leftPlus
-                objSubItem.Top = ((tempIndex \ Me._subItemCount) * (objSubItem.Height + 2)) + 2
-                tempIndex += 1
+                objSubItem.Left = ((i Mod Me._subItemCount) * (objSubItem.Width + 4)) + leftPlus
+                objSubItem.Top = ((i \ Me._subItemCount) * (objSubItem.Height + 2)) + 2
             Next i
             Me.Invalidate()
         End If
@@ -70,8 +67,7 @@ Public Class PicGroup
     ''' temp.Count is the running visible index. ListSubItem must hold at least one item.
     ''' </summary>
     Public Sub ChangeLocation()
-        Dim pol As New Point(0, 0)
-        Me.AutoScrollPosition = pol
+        Me.AutoScrollPosition = New Point(0, 0)
         Try
             Dim temp As New List(Of Control)
             Dim leftPlus As Integer = 0
