@@ -179,7 +179,7 @@ Partial Public Class ClipProgressBar
     ''' 0 is normal, 1 is hovering over the thumb and 2 is dragging. Paint uses this value to pick
     ''' the thumb bitmap.
     ''' </summary>
-    Private BtnStrar As Integer
+    Private BtnState As Integer
 
     Private _PlanLeft As Bitmap
     Public Property PlanLeft() As Bitmap
@@ -271,7 +271,7 @@ Partial Public Class ClipProgressBar
     ''' Leaving the control returns the thumb to its normal image.
     ''' </summary>
     Private Sub PlayProgressBar_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
-        BtnStrar = 0
+        BtnState = 0
         Invalidate()
     End Sub
 
@@ -293,9 +293,9 @@ Partial Public Class ClipProgressBar
         Dim p As Point
         Dim bs As Size
         If BtnRect.Contains(e.X, e.Y) Then
-            BtnStrar = 1
+            BtnState = 1
         Else
-            BtnStrar = 0
+            BtnState = 0
         End If
         If MouDown Then
             p = New Point(TemBtnLeft + (e.X - DownPoint.X), BtnRect.Top)
@@ -308,7 +308,7 @@ Partial Public Class ClipProgressBar
             bs = New Size(BtnRect.Width, BtnRect.Height)
             BtnRect = New Rectangle(p, bs)
 
-            BtnStrar = 2
+            BtnState = 2
         End If
         Me.Invalidate()
     End Sub
@@ -376,7 +376,7 @@ Partial Public Class ClipProgressBar
                 gre2.Dispose()
                 bitMap.Dispose()
             End If
-            Select Case BtnStrar
+            Select Case BtnState
                 Case 0
                     ' All three thumb states take their source rectangle from _PlanBtnNol, so the
                     ' hover and pressed bitmaps must be the same size.

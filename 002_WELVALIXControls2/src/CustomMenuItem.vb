@@ -223,10 +223,10 @@ Imports WELVALIX.Controls
             If value = 2 Then
                 For i As Integer = 0 To Me.Parent.Controls.Count - 1
                     If Not Me.Name = Me.Parent.Controls(i).Name Then
-                        Dim temp = TryCast(Me.Parent.Controls(i), CustomMenuItem)
+                        Dim sibling = TryCast(Me.Parent.Controls(i), CustomMenuItem)
                         ' Setting 0 on a sibling does not cascade, because only 2 walks the
                         ' siblings.
-                        If temp IsNot Nothing AndAlso temp.Panelstate = 2 Then temp.Panelstate = 0
+                        If sibling IsNot Nothing AndAlso sibling.Panelstate = 2 Then sibling.Panelstate = 0
                     End If
                 Next
             End If

@@ -87,7 +87,7 @@ Public Class CustomSideBarSubItem
     ''' Builds the preview bitmap at HintPan's current size, so getPanRect must size HintPan first.
     ''' A zero width or height makes the Bitmap constructor throw.
     ''' </summary>
-    Private Sub CopyDestBack(caption As Image)
+    Private Sub CopyDestBack(picture As Image)
         '要复制到的背景图片
         Dim _newImage As Bitmap
 
@@ -116,10 +116,10 @@ Public Class CustomSideBarSubItem
         _newImage = New Bitmap(My.Resources.tshadowright) '设置图片
         tb_ = New TextureBrush(_newImage) '定义笔刷
         g2.FillRectangle(tb_, SideBarItem.HintPan.Width - _newImage.Width, 5, 5, SideBarItem.HintPan.Height - _newImage.Height - 5)
-        _newImage = New Bitmap(caption)
+        _newImage = New Bitmap(picture)
         ' The image is 2 pixels smaller each way and drawn at (1, 1), so the 1-pixel edge of the
         ' border stays visible.
-        Dim _b As New Bitmap(ThumbAsJPG(caption, SideBarItem.HintPan.Width - 2, SideBarItem.HintPan.Height - 2))
+        Dim _b As New Bitmap(ThumbAsJPG(picture, SideBarItem.HintPan.Width - 2, SideBarItem.HintPan.Height - 2))
         g2.DrawImage(_b, 1, 1)
         '最后显示出来
         g2.Dispose()

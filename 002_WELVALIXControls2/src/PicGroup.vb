@@ -64,12 +64,12 @@ Public Class PicGroup
 
     ''' <summary>
     ''' Lays out again only the visible children, in Controls order, so hidden items leave no hole.
-    ''' temp.Count is the running visible index. ListSubItem must hold at least one item.
+    ''' visibleItems.Count is the running visible index. ListSubItem must hold at least one item.
     ''' </summary>
     Public Sub ChangeLocation()
         Me.AutoScrollPosition = New Point(0, 0)
         Try
-            Dim temp As New List(Of Control)
+            Dim visibleItems As New List(Of Control)
             Dim leftPlus As Integer = 0
             If (_listSubItem(0) IsNot Nothing) Then
                 leftPlus = (Me.Width - (((Me._subItemCount * (_listSubItem(0).Width + 4)) - 4))) >> 1
@@ -77,9 +77,9 @@ Public Class PicGroup
             End If
             For Each con As Control In Me.Controls
                 If con.Visible Then
-                    con.Left = ((temp.Count Mod Me._subItemCount) * (con.Width + 4)) + leftPlus
-                    con.Top = ((temp.Count \ Me._subItemCount) * (con.Height + 2)) + 2
-                    temp.Add(con)
+                    con.Left = ((visibleItems.Count Mod Me._subItemCount) * (con.Width + 4)) + leftPlus
+                    con.Top = ((visibleItems.Count \ Me._subItemCount) * (con.Height + 2)) + 2
+                    visibleItems.Add(con)
                 End If
             Next
         Catch ex As Exception

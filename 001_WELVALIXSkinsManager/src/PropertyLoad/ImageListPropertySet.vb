@@ -28,11 +28,11 @@ Namespace PropertyLoad
             ' comma-separated property names. For example, "Normal;Hover,Pressed" asks for two
             ' sub-images: the first goes to Normal, and the second goes to both Hover and Pressed.
             Dim sortInfo As String = propertyNode.SelectSingleNode("Sort").InnerText
-            Dim array1() As String = sortInfo.Split(New Char() {";"c})
-            Dim _arrImg() As Image = _img.GetSubImages(array1.Length, isVertical)
+            Dim groups() As String = sortInfo.Split(New Char() {";"c})
+            Dim _arrImg() As Image = _img.GetSubImages(groups.Length, isVertical)
             For index As Integer = 0 To _arrImg.Length - 1
-                Dim array2() As String = array1(index).Split(New Char() {","c})
-                For Each propertyName As String In array2
+                Dim propertyNames() As String = groups(index).Split(New Char() {","c})
+                For Each propertyName As String In propertyNames
                     ' Names that are not found on the property type are skipped.
                     Dim p As PropertyInfo = [property].PropertyType.GetProperty(propertyName)
                     If Object.ReferenceEquals(p, Nothing) = False Then
