@@ -107,7 +107,6 @@ Partial Public Class ButtonControl
         g.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
         g.PixelOffsetMode = Drawing2D.PixelOffsetMode.HighQuality
 
-        bg.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
         bg.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         bg.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
         bg.CompositingMode = Drawing2D.CompositingMode.SourceOver

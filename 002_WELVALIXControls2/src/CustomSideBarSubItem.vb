@@ -116,7 +116,6 @@ Public Class CustomSideBarSubItem
         _newImage = New Bitmap(My.Resources.tshadowright) '设置图片
         tb_ = New TextureBrush(_newImage) '定义笔刷
         g2.FillRectangle(tb_, SideBarItem.HintPan.Width - _newImage.Width, 5, 5, SideBarItem.HintPan.Height - _newImage.Height - 5)
-        _newImage = New Bitmap(picture)
         ' The image is 2 pixels smaller each way and drawn at (1, 1), so the 1-pixel edge of the
         ' border stays visible.
         Dim _b As New Bitmap(ThumbAsJPG(picture, SideBarItem.HintPan.Width - 2, SideBarItem.HintPan.Height - 2))

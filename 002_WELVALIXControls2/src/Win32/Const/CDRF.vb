@@ -5,7 +5,7 @@ Namespace Win32.Const
     ''' </summary>
     Friend NotInheritable Class CDRF
         Public Const CDRF_DODEFAULT As Integer = 0
-        Public Const CDRF_NEWFONT As Integer = 1 * 2
+        Public Const CDRF_NEWFONT As Integer = 2
         Public Const CDRF_NOTIFYITEMDRAW As Integer = &H20
         Public Const CDRF_NOTIFYITEMERASE As Integer = &H80
         Public Const CDRF_NOTIFYPOSTERASE As Integer = &H40
