@@ -1,5 +1,5 @@
 ''' <summary>
-''' One of each control of 002 with a few items, each event written to the console.
+''' One of each control of WELVALIXControls2 with a few items, each event written to the console.
 ''' </summary>
 Public Class MainForm
     Inherits Form
